@@ -1,4 +1,0 @@
-Partial Public Class Form2
-    Inherits System.Windows.Forms.Form
-
-End Class
