@@ -144,6 +144,15 @@ Public Class Form1
         InitializeComponent()
 
         'InitializeComponent() 呼び出しの後で初期化を追加します。
+        ' f3 lies over this window, so its input goes to this window's own handlers.
+        AddHandler f3.PictureBox1.MouseDown, AddressOf PictureBox1_MouseDown
+        AddHandler f3.PictureBox1.MouseMove, AddressOf PictureBox1_MouseMove
+        AddHandler f3.PictureBox1.MouseUp, AddressOf PictureBox1_MouseUp
+        AddHandler f3.PictureBox1.MouseEnter, AddressOf PictureBox1_MouseEnter
+        AddHandler f3.PictureBox1.DoubleClick, AddressOf PictureBox1_DoubleClick
+        AddHandler f3.PictureBox1.DragEnter, AddressOf PictureBox1_DragEnter
+        AddHandler f3.PictureBox1.DragDrop, AddressOf PictureBox1_DragDrop
+        AddHandler f3.KeyDown, AddressOf Form1_KeyDown
 
     End Sub
 
@@ -205,9 +214,9 @@ Public Class Form1
         kiokusw = kiokusw2
 
         ' Arguments are split on spaces, so a path containing spaces arrives in pieces. A piece
-        ' with a colon starts a new path, and a piece without one is joined to the previous path
-        ' with a space. Example: "C:\My Pics\a.jpg" splits into "C:\My and Pics\a.jpg", which are
-        ' joined back; the quotes are removed at the next step.
+        ' with a colon or a rooted one ("\\server", "/home") starts a new path, and any other piece
+        ' is joined to the previous path with a space. Example: "C:\My Pics\a.jpg" splits into
+        ' "C:\My and Pics\a.jpg", which are joined back; the quotes are removed at the next step.
         ddfname = Split(Command, " ")
 
         ' Splitting an empty command line gives a single empty element, so this test means
@@ -223,7 +232,7 @@ Public Class Form1
             For x = 0 To UBound(ddfname)
                 str1(0) = ddfname(x)
                 str3 = Filter(str1, ":", True)
-                If UBound(str3) < 0 Then
+                If UBound(str3) < 0 And Not IO.Path.IsPathRooted(Replace(str1(0), """", "")) Then
                     str2(y - 1) = str2(y - 1) & " " & str1(0)
                 Else
                     ReDim Preserve str2(y)
@@ -248,9 +257,11 @@ Public Class Form1
                         yomikomidir = fname
 
                         ' touroku reads yomikomidir and the shared fname and echk fields, so
-                        ' yomikomidir has to be set before the thread starts.
+                        ' yomikomidir has to be set before the thread starts, and the scan must
+                        ' end before the next argument reuses them.
                         Dim myth As New Thread(AddressOf Me.touroku)
                         myth.Start()
+                        myth.Join()
                         System.Windows.Forms.Application.DoEvents()
                         F1.hyouji()
                     End If
@@ -259,6 +270,7 @@ Public Class Form1
                         yomikomidir = LinkSource(fname)
                         Dim myth As New Thread(AddressOf Me.touroku)
                         myth.Start()
+                        myth.Join()
                         System.Windows.Forms.Application.DoEvents()
                         F1.hyouji()
                     End If
@@ -588,9 +600,9 @@ Public Class Form1
                 ' In random mode sinkou is a position in rint, which maps it to a list index. rint
                 ' must therefore hold one entry per list item.
                 If randsw = False Then
-                    abmp = Bitmap.FromFile(CStr(ListBox1.Items(sinkou)))
+                    abmp = Bitmap.FromFile(Replace(CStr(ListBox1.Items(sinkou)), "\", IO.Path.DirectorySeparatorChar))
                 Else
-                    abmp = Bitmap.FromFile(CStr(ListBox1.Items(rint(sinkou))))
+                    abmp = Bitmap.FromFile(Replace(CStr(ListBox1.Items(rint(sinkou))), "\", IO.Path.DirectorySeparatorChar))
                 End If
                 If randsw = False Then
                     fp = CStr(ListBox1.Items(sinkou))
@@ -789,9 +801,9 @@ Public Class Form1
                                 PictureBox1.Image.Dispose()
                             End If
                             If randsw = False Then
-                                PictureBox1.Image = Image.FromFile(CStr(ListBox1.Items(sinkou)))
+                                PictureBox1.Image = Image.FromFile(Replace(CStr(ListBox1.Items(sinkou)), "\", IO.Path.DirectorySeparatorChar))
                             Else
-                                PictureBox1.Image = Image.FromFile(CStr(ListBox1.Items(rint(sinkou))))
+                                PictureBox1.Image = Image.FromFile(Replace(CStr(ListBox1.Items(rint(sinkou))), "\", IO.Path.DirectorySeparatorChar))
                             End If
                             Me.Opacity = mo
                             Me.BringToFront()
@@ -843,9 +855,9 @@ Public Class Form1
                             g.Dispose()
                         Else
                             If randsw = False Then
-                                PictureBox1.Image = Image.FromFile(CStr(ListBox1.Items(sinkou)))
+                                PictureBox1.Image = Image.FromFile(Replace(CStr(ListBox1.Items(sinkou)), "\", IO.Path.DirectorySeparatorChar))
                             Else
-                                PictureBox1.Image = Image.FromFile(CStr(ListBox1.Items(rint(sinkou))))
+                                PictureBox1.Image = Image.FromFile(Replace(CStr(ListBox1.Items(rint(sinkou))), "\", IO.Path.DirectorySeparatorChar))
                             End If
                             Me.Opacity = mo
                             Me.BringToFront()
