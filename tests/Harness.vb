@@ -35,7 +35,7 @@ Public Class Harness
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start()
-        If Not t.Join(120000) Then Throw New TimeoutException("UI thread hung")
+        If Not t.Join(60000) Then Throw New TimeoutException("UI thread hung")
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
@@ -78,7 +78,7 @@ Public Class Harness
     ''' <summary>Answers a file dialog with these paths (each quoted when there are several).</summary>
     Public Sub Pick(ByVal titlePart As String, ParamArray paths As String())
         Answer(titlePart, Sub(d)
-                              Find(Of ComboBox)(d, Nothing).Text = If(paths.Length = 1, paths(0), """" & String.Join(""" """, paths) & """")
+                              d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = If(paths.Length = 1, paths(0), """" & String.Join(""" """, paths) & """")
                               Find(Of Button)(d, "Open", "Save").PerformClick()
                           End Sub)
     End Sub
@@ -141,3 +141,74 @@ Public Class Harness
         End If
     End Sub
 End Class
+
+''' <summary>Input as the user gives it, raised through the controls' own events.</summary>
+Public Module Input
+    Private Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Key(ByVal c As Control, ByVal k As Keys)
+        Raise(c, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    ''' <summary>An arrow key, which reaches a form as a dialog key.</summary>
+    Public Sub DialogKey(ByVal f As Form, ByVal k As Keys)
+        f.GetType().GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {k})
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Down(ByVal c As Control, ByVal b As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Raise(c, "OnMouseDown", New MouseEventArgs(b, 1, x, y, 0))
+    End Sub
+
+    Public Sub Move(ByVal c As Control, ByVal b As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Raise(c, "OnMouseMove", New MouseEventArgs(b, 0, x, y, 0))
+    End Sub
+
+    Public Sub Up(ByVal c As Control, ByVal b As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Raise(c, "OnMouseUp", New MouseEventArgs(b, 1, x, y, 0))
+    End Sub
+
+    Public Sub DoubleClick(ByVal c As Control)
+        Raise(c, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    Public Sub Enter(ByVal c As Control)
+        Raise(c, "OnMouseEnter", EventArgs.Empty)
+    End Sub
+
+    Public Sub Scroll(ByVal t As TrackBar, ByVal v As Integer)
+        t.Value = v
+        Raise(t, "OnScroll", EventArgs.Empty)
+    End Sub
+
+    Public Sub Drop(ByVal c As Control, ParamArray files As String())
+        Dim data As New DataObject(DataFormats.FileDrop, files)
+        Raise(c, "OnDragEnter", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None))
+        Raise(c, "OnDragDrop", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ''' <summary>Writes a shortcut to target: the Shell Link header and LinkInfo with its local base path.</summary>
+    Public Function Shortcut(ByVal file As String, ByVal target As String) As String
+        Dim path As Byte() = Text.Encoding.UTF8.GetBytes(target & Chr(0))
+        Using w As New BinaryWriter(IO.File.Create(file))
+            w.Write(&H4C)
+            w.Write(New Guid("00021401-0000-0000-C000-000000000046").ToByteArray())
+            w.Write(2)
+            w.Write(New Byte(&H4C - 24 - 1) {})
+            w.Write(&H1C + 17 + path.Length + 1)
+            w.Write(&H1C)
+            w.Write(1)
+            w.Write(&H1C)
+            w.Write(&H1C + 17)
+            w.Write(0)
+            w.Write(&H1C + 17 + path.Length)
+            w.Write(17) : w.Write(3) : w.Write(0) : w.Write(16) : w.Write(CByte(0))
+            w.Write(path)
+            w.Write(CByte(0))
+        End Using
+        Return file
+    End Function
+End Module
