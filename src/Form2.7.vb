@@ -282,7 +282,8 @@ Partial Public Class Form2
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        licount()
+        ' Removing the selected list clears the selection while the item may still be counted.
+        If ListBox1.SelectedIndex >= 0 Then licount()
     End Sub
 
 #End Region

@@ -1,0 +1,51 @@
+Public Class ListTests
+
+    <Fact>
+    Public Sub SaveListLoadRenameCleanAndDeleteSavedLists()
+        Harness.UI(Sub()
+                       Using h As New Harness()
+                           Dim folder = Path.Combine(h.Dir, "pics")
+                           For Each n In {"a", "b", "c"}
+                               Harness.Picture(Path.Combine(folder, n & ".png"), 40, 30)
+                           Next
+                           h.Start(folder)
+                           Key(h.F, Keys.Down)
+                           h.Type("保存リスト名入力", "mine")
+                           Key(h.F, Keys.F5)
+                           Assert.True(File.Exists(Path.Combine(h.Dir, "mine.hal")))
+                           Down(h.F.PictureBox1, MouseButtons.Right, 10, 200)
+                           Assert.Equal({"mine"}, h.F.f2.ListBox1.Items.Cast(Of String).ToArray())
+                           Assert.Equal("画像数 3 枚", h.F.f2.Labellistcount.Text)
+
+                           Key(h.F, Keys.F3)
+                           h.Type("保存リスト名入力", "mine")
+                           h.Type("上書き確認", "mine")
+                           Key(h.F, Keys.F5)
+                           Assert.Equal(0, h.Pending)
+                           Assert.Equal("画像数 2 枚", h.F.f2.Labellistcount.Text)
+
+                           Key(h.F, Keys.F4)
+                           Key(h.F, Keys.F6)
+                           Key(h.F, Keys.F6)
+                           Harness.Pump(500)
+                           Assert.Equal(2, h.F.ListBox1.Items.Count)
+                           Assert.True(h.F.Timer1.Enabled)
+
+                           h.Type("リスト名変更", "renamed")
+                           Key(h.F, Keys.F8)
+                           Assert.Equal({"renamed"}, h.F.f2.ListBox1.Items.Cast(Of String).ToArray())
+
+                           File.Delete(CStr(h.F.ListBox1.Items(0)))
+                           h.Click("不明画像の削除", "OK")
+                           Key(h.F, Keys.F9)
+                           Assert.Equal("画像数 1 枚", h.F.f2.Labellistcount.Text)
+
+                           h.Click("再生リスト削除確認", "OK")
+                           Key(h.F, Keys.F7)
+                           Assert.False(File.Exists(Path.Combine(h.Dir, "renamed.hal")))
+                           Assert.Equal(0, h.F.f2.ListBox1.Items.Count)
+                       End Using
+                   End Sub)
+    End Sub
+
+End Class
