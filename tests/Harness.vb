@@ -65,13 +65,13 @@ Public Class Harness
     End Sub
 
     Public Sub Click(ByVal titlePart As String, ByVal button As String)
-        Answer(titlePart, Sub(d) Find(Of Button)(d, button).PerformClick())
+        Answer(titlePart, Sub(d) Press(Find(Of Button)(d, button)))
     End Sub
 
     Public Sub Type(ByVal titlePart As String, ByVal text As String)
         Answer(titlePart, Sub(d)
                               Find(Of TextBox)(d, Nothing).Text = text
-                              Find(Of Button)(d, "OK").PerformClick()
+                              Press(Find(Of Button)(d, "OK"))
                           End Sub)
     End Sub
 
@@ -79,7 +79,7 @@ Public Class Harness
     Public Sub Pick(ByVal titlePart As String, ParamArray paths As String())
         Answer(titlePart, Sub(d)
                               d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = If(paths.Length = 1, paths(0), """" & String.Join(""" """, paths) & """")
-                              Find(Of Button)(d, "Open", "Save").PerformClick()
+                              Press(Find(Of Button)(d, "Open", "Save"))
                           End Sub)
     End Sub
 
@@ -169,6 +169,11 @@ Public Module Input
 
     Public Sub Up(ByVal c As Control, ByVal b As MouseButtons, ByVal x As Integer, ByVal y As Integer)
         Raise(c, "OnMouseUp", New MouseEventArgs(b, 1, x, y, 0))
+    End Sub
+
+    ''' <summary>A click on a button; PerformClick does nothing on a dialog that was shown hidden before.</summary>
+    Public Sub Press(ByVal b As Button)
+        Raise(b, "OnClick", EventArgs.Empty)
     End Sub
 
     Public Sub DoubleClick(ByVal c As Control)
