@@ -344,7 +344,7 @@ Public Class Form6
                                     Dim g As Integer
                                     For g = 0 To F1.f4.ListBox1.Items.Count - 1
                                         If F1.f4.ListBox1.Items(g) = kakifld(i) Then
-                                            F1.f4.ListBox1.Items(g) = kakifld(i)
+                                            F1.f4.ListBox1.Items(g) = kakifname
                                         End If
                                     Next g
                                     For g = 0 To F1.ListBox1.Items.Count - 1
@@ -365,7 +365,7 @@ Public Class Form6
                                 Dim g As Integer
                                 For g = 0 To F1.f4.ListBox1.Items.Count - 1
                                     If F1.f4.ListBox1.Items(g) = kakifld(i) Then
-                                        F1.f4.ListBox1.Items(g) = kakifld(i)
+                                        F1.f4.ListBox1.Items(g) = kafn
                                     End If
                                 Next g
                                 For g = 0 To F1.ListBox1.Items.Count - 1

@@ -15,7 +15,8 @@ Public Class Harness
 
     Public ReadOnly Dir As String
     Public F As areaslide.Form1
-    Private ReadOnly answers As New Queue(Of Tuple(Of String, Action(Of Form)))
+    Private ReadOnly answers As New Queue(Of Tuple(Of String, Action(Of Form), Integer))
+    Private seen As Integer
     Private WithEvents answerer As Timer
 
     Public Sub New(Optional ByVal folder As String = Nothing)
@@ -23,19 +24,35 @@ Public Class Harness
         Directory.CreateDirectory(Dir)
     End Sub
 
-    ''' <summary>Runs body on an STA thread and rethrows what it throws.</summary>
+    Private Shared ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private Shared uiThread As Threading.Thread
+
+    ''' <summary>
+    ''' Runs body on the one UI thread that every test shares (Mono's dialogs keep state from the
+    ''' thread that first showed them) and rethrows what it throws.
+    ''' </summary>
     Public Shared Sub UI(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Threading.Thread(Sub()
+                                                For Each item In work.GetConsumingEnumerable()
+                                                    item()
+                                                Next
+                                            End Sub)
+            uiThread.SetApartmentState(Threading.ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+        End If
         Dim err As Exception = Nothing
-        Dim t As New Threading.Thread(Sub()
-                                          Try
-                                              body()
-                                          Catch ex As Exception
-                                              err = ex
-                                          End Try
-                                      End Sub)
-        t.SetApartmentState(Threading.ApartmentState.STA)
-        t.Start()
-        If Not t.Join(60000) Then Throw New TimeoutException("UI thread hung")
+        Dim done As New Threading.ManualResetEventSlim()
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         err = ex
+                     End Try
+                     done.Set()
+                 End Sub)
+        If Not done.Wait(60000) Then Throw New TimeoutException("UI thread hung")
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
@@ -60,8 +77,8 @@ Public Class Harness
     End Sub
 
     ''' <summary>Queues an answer for the next open dialog whose title holds titlePart.</summary>
-    Public Sub Answer(ByVal titlePart As String, ByVal act As Action(Of Form))
-        answers.Enqueue(Tuple.Create(titlePart, act))
+    Public Sub Answer(ByVal titlePart As String, ByVal act As Action(Of Form), Optional ByVal ticks As Integer = 1)
+        answers.Enqueue(Tuple.Create(titlePart, act, ticks))
     End Sub
 
     Public Sub Click(ByVal titlePart As String, ByVal button As String)
@@ -75,12 +92,19 @@ Public Class Harness
                           End Sub)
     End Sub
 
-    ''' <summary>Answers a file dialog with these paths (each quoted when there are several).</summary>
+    ''' <summary>
+    ''' Answers a file dialog with these paths (each quoted when there are several) once it has been
+    ''' open 1.5 s: closed sooner, Mono's dialog can deadlock with its own thumbnail thread.
+    ''' </summary>
     Public Sub Pick(ByVal titlePart As String, ParamArray paths As String())
         Answer(titlePart, Sub(d)
-                              d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = If(paths.Length = 1, paths(0), """" & String.Join(""" """, paths) & """")
+                              ' The name box offers the names used before in a drop-down that would keep the dialog open.
+                              Dim box = d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                              box.Items.Clear()
+                              box.Text = If(paths.Length = 1, paths(0), """" & String.Join(""" """, paths) & """")
+                              box.DroppedDown = False
                               Press(Find(Of Button)(d, "Open", "Save"))
-                          End Sub)
+                          End Sub, 15)
     End Sub
 
     Public ReadOnly Property Pending As Integer
@@ -93,6 +117,9 @@ Public Class Harness
         If answers.Count = 0 Then Exit Sub
         For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
             If d.Visible AndAlso d.Text.Contains(answers.Peek().Item1) AndAlso (d.Modal OrElse d.GetType().Namespace <> "areaslide") Then
+                seen += 1
+                If seen < answers.Peek().Item3 Then Exit Sub
+                seen = 0
                 answers.Dequeue().Item2.Invoke(d)
                 Exit Sub
             End If
