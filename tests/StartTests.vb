@@ -22,4 +22,23 @@ Public Class StartTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OlderSettingsFileOf39RecordsIsReadAndRewrittenInTheNewLayout()
+        Harness.UI(Sub()
+                       Using h As New Harness()
+                           Dim old As New List(Of String) From {"""areaslide4.1""", "60", "70", "320", "240"}
+                           old.AddRange(Enumerable.Repeat("50", 12))
+                           old.Add("2000")
+                           old.AddRange({"#FALSE#", "#FALSE#", "0", "0"})
+                           old.AddRange(Enumerable.Repeat("#FALSE#", 11))
+                           old.AddRange({"#FALSE#", "0", "0", "#FALSE#", "#FALSE#", "100"})
+                           Assert.Equal(39, old.Count)
+                           File.WriteAllText(Path.Combine(h.Dir, "areaslide.had"), String.Join(",", old) & vbCrLf)
+                           h.Start()
+                           Assert.Equal(New Rectangle(70, 60, 320, 240), h.F.Bounds)
+                           Assert.Equal(43, File.ReadAllText(Path.Combine(h.Dir, "areaslide.had")).Split(","c).Length - 1)
+                       End Using
+                   End Sub)
+    End Sub
+
 End Class
