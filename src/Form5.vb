@@ -407,8 +407,8 @@ Public Class Form5
     End Sub
     ''' <summary>
     ''' Arrow keys arrive here as dialog keys. Each branch repeats the matching branch in
-    ''' Form5_KeyDown, so change both together. Every path returns False and MyBase.ProcessDialogKey
-    ''' is never called, so the form's default dialog-key handling does not run here.
+    ''' Form5_KeyDown, so change both together. A handled arrow returns True, so it does not reach
+    ''' Form5_KeyDown as well; MyBase.ProcessDialogKey is never called.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Dim c1, c2 As Boolean
@@ -425,7 +425,7 @@ Public Class Form5
                     F1.Timer1.Enabled = c1
                     F1.f2.f6sw = False
                 End If
-                Exit Function
+                Return True
 
             Case Keys.Right
                 If F1.f2.keysw = False Then
@@ -439,7 +439,7 @@ Public Class Form5
                     F1.Timer1.Enabled = c2
                     F1.f2.f6sw = False
                 End If
-                Exit Function
+                Return True
             Case Keys.Up
                 If F1.f2.f6sw = False And F1.f2.keysw = False Then
                     If F1.Timer1.Enabled = False Then
@@ -451,12 +451,12 @@ Public Class Form5
                         F1.Timer1.Enabled = True
                     End If
                 End If
-                Exit Function
+                Return True
             Case Keys.Down
                 If F1.f2.f6sw = False And F1.f2.keysw = False Then
                     F1.Timer1.Enabled = False
                 End If
-                Exit Function
+                Return True
         End Select
     End Function
 End Class

@@ -31,7 +31,7 @@ Public Class ExitTests
             Next
             ' The title turns to the picture's name once the show runs.
             Threading.Thread.Sleep(500)
-            Run("xdotool", "windowfocus " & window.Split(CChar(vbLf))(0) & " key k Escape")
+            Run("xdotool", "key --window " & window.Split(CChar(vbLf))(0) & " k Escape")
             Assert.True(program.WaitForExit(15000))
             Assert.Contains("#TRUE#", File.ReadAllText(Path.Combine(folder, "areaslide.had")))
             Assert.StartsWith("2,", File.ReadAllText(Path.Combine(folder, "list.had")))

@@ -180,9 +180,9 @@ Public Module Input
         Raise(c, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
-    ''' <summary>An arrow key, which reaches a form as a dialog key.</summary>
+    ''' <summary>An arrow key: a dialog key first, and a key press too unless the form took it.</summary>
     Public Sub DialogKey(ByVal f As Form, ByVal k As Keys)
-        f.GetType().GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {k})
+        If Not CBool(f.GetType().GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {k})) Then Key(f, k)
         Application.DoEvents()
     End Sub
 
