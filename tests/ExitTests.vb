@@ -17,18 +17,19 @@ Public Class ExitTests
             File.Copy(f, Path.Combine(folder, Path.GetFileName(f)))
         Next
         Dim pics = Path.Combine(folder, "pics")
-        Harness.Picture(Path.Combine(pics, "a.png"), 40, 30)
-        Harness.Picture(Path.Combine(pics, "b.png"), 40, 30)
+        Harness.Picture(Path.Combine(pics, "exit-a.png"), 40, 30)
+        Harness.Picture(Path.Combine(pics, "exit-b.png"), 40, 30)
         Dim start As New Diagnostics.ProcessStartInfo("mono", "areaslide.exe " & pics) With {.UseShellExecute = False, .WorkingDirectory = folder}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Dim program = Diagnostics.Process.Start(start)
         Try
             Dim window = ""
             For i = 1 To 50
-                window = Run("xdotool", "search --onlyvisible --pid " & program.Id & " --name ""png$""")
+                window = Run("xdotool", "search --onlyvisible --pid " & program.Id & " --name ""^exit-.*png$""")
                 If window <> "" Then Exit For
                 Threading.Thread.Sleep(200)
             Next
+            Assert.NotEqual("", window)
             ' The title turns to the picture's name once the show runs.
             Threading.Thread.Sleep(500)
             Run("xdotool", "key --window " & window.Split(CChar(vbLf))(0) & " k Escape")
