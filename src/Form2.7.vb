@@ -164,26 +164,13 @@ Partial Public Class Form2
 #End Region
 #Region " エリア設定処理 "
 
-    Private Sub TrackBarhaba_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBarhaba.Scroll
-        F1.mw = TrackBarhaba.Value
-        If F1.onajisw = True Then F1.mh = F1.mw
-        F1.Width = F1.mw
-        F1.Height = F1.mh
-        If keysw = False Then
-            tsw = F1.Timer1.Enabled
-            F1.Timer1.Enabled = False
-            hsw = F1.hyoujisw
-            F1.hyoujisw = False
-        End If
-        keysw = True
-        keyint += 1
-        Timer1.Enabled = True
-        f2set()
-    End Sub
-
-    Private Sub TrackBartakasa_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBartakasa.Scroll
-        F1.mh = TrackBartakasa.Value
-        If F1.onajisw = True Then F1.mw = F1.mh
+    ''' <summary>
+    ''' Width and height sliders. While CheckBoxonaji is on, the slider moved sets both.
+    ''' </summary>
+    Private Sub TrackBarhaba_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBarhaba.Scroll, TrackBartakasa.Scroll
+        Dim v As Integer = CType(sender, TrackBar).Value
+        If sender Is TrackBarhaba Or F1.onajisw = True Then F1.mw = v
+        If sender Is TrackBartakasa Or F1.onajisw = True Then F1.mh = v
         F1.Width = F1.mw
         F1.Height = F1.mh
         If keysw = False Then
