@@ -270,6 +270,10 @@ Partial Public Class Form2
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         ' Removing the selected list clears the selection while the item may still be counted.
+        ' Mono raises this again for a click on the selected entry; Windows only when it changes.
+        Static shown As Object
+        If ListBox1.SelectedItem Is shown Then Exit Sub
+        shown = ListBox1.SelectedItem
         If ListBox1.SelectedIndex >= 0 Then licount()
     End Sub
 

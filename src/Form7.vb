@@ -31,6 +31,11 @@ Public Class Form7
         Me.DialogResult = DialogResult.OK
     End Sub
 
+    ' Under Mono, ShowDialog disables every open form, this one too once Form1_Load has shown it.
+    Private Sub Form7_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible Then Me.Enabled = True
+    End Sub
+
     Private Sub Form7_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.DialogResult <> DialogResult.OK Then kakishori = 1
     End Sub

@@ -171,7 +171,7 @@ End Class
 
 ''' <summary>Input as the user gives it, raised through the controls' own events.</summary>
 Public Module Input
-    Private Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+    Public Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
         c.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
         Application.DoEvents()
     End Sub
@@ -198,9 +198,10 @@ Public Module Input
         Raise(c, "OnMouseUp", New MouseEventArgs(b, 1, x, y, 0))
     End Sub
 
-    ''' <summary>A click on a button; PerformClick does nothing on a dialog that was shown hidden before.</summary>
+    ''' <summary>A click on a button, which does nothing while the button is disabled.</summary>
     Public Sub Press(ByVal b As Button)
-        Raise(b, "OnClick", EventArgs.Empty)
+        b.PerformClick()
+        Application.DoEvents()
     End Sub
 
     Public Sub DoubleClick(ByVal c As Control)

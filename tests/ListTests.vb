@@ -30,6 +30,15 @@ Public Class ListTests
                            Harness.Pump(500)
                            Assert.Equal(2, h.F.ListBox1.Items.Count)
                            Assert.True(h.F.Timer1.Enabled)
+                           ' Mono raises SelectedIndexChanged for the same list right after DoubleClick.
+                           AddHandler h.F.f2.ListBox1.DoubleClick, Sub() Raise(h.F.f2.ListBox1, "OnSelectedIndexChanged", EventArgs.Empty)
+                           Key(h.F, Keys.F4)
+                           For Each count In {2, 4}
+                               DoubleClick(h.F.f2.ListBox1)
+                               Harness.Pump(500)
+                               Assert.Equal(count, h.F.ListBox1.Items.Count)
+                               Assert.Equal("画像数 2 枚", h.F.f2.Labellistcount.Text)
+                           Next
 
                            h.Type("リスト名変更", "renamed")
                            Key(h.F, Keys.F8)
