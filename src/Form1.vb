@@ -400,8 +400,8 @@ Public Class Form1
         FileClose(97)
 
         ' A 39-record file lacks the last four fields (kmsw, t0, l0, koteisw). It is read in that
-        ' shorter layout and rewritten at once by kakikomi, which appends the four fields from
-        ' their current values, so the full read below finds 43 records.
+        ' shorter layout and rewritten at once by kakikomi, with the two colours read and the four
+        ' fields appended from their current values, so the full read below finds 43 records.
         Select Case i
             Case 39
                 FileOpen(31, kfname, OpenMode.Input)
@@ -448,6 +448,8 @@ Public Class Form1
                 Input(31, tbo)          '39
 
                 FileClose(31)
+                bc = System.Drawing.ColorTranslator.FromOle(haikeiint)
+                bc2 = System.Drawing.ColorTranslator.FromOle(haikei2int)
                 kakikomi()
 
         End Select
@@ -997,7 +999,7 @@ Public Class Form1
     ''' </summary>
     Private Sub dfchk()
         Dim dname, mname, hname, tname As String
-        dname = IO.Path.GetDirectoryName(nfname)
+        dname = dirname
         mname = IO.Path.GetFileNameWithoutExtension(nfname)
         hname = IO.Path.GetExtension(nfname)
         tname = dname & "\" & mname & "_" & CStr(d) & hname
@@ -2070,7 +2072,7 @@ Public Class Form1
         Next
 
         For i = max To 1 Step -1
-            ri = CInt(Int((i - 1) * Rnd() + 1))
+            ri = CInt(Int((i + 1) * Rnd()))
 
             tmp = rndary(i)
             rndary(i) = rndary(ri)

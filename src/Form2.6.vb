@@ -329,7 +329,7 @@ Partial Public Class Form2
             ' Deleting the settings file makes the new instance start with defaults.
             Kill(F1.kfname)
             Dim s As String
-            s = F1.cd & "\areaslide.exe"
+            s = Replace(F1.cd & "\areaslide.exe", "\", IO.Path.DirectorySeparatorChar)
             System.Diagnostics.Process.Start(s)
 
             ' End exits without the normal form closing, so the tray icon is hidden first or it

@@ -56,7 +56,8 @@ Public Class ExportTests
         Harness.UI(Sub()
                        Using h As New Harness()
                            h.Start()
-                           Drop(h.F.PictureBox1, Harness.Picture(Path.Combine(h.Dir, "Temporary Internet Files", "w.png"), 40, 30))
+                           Dim web = Path.Combine(h.Dir, "Temporary Internet Files")
+                           Drop(h.F.PictureBox1, Harness.Picture(Path.Combine(web, "1", "w.png"), 40, 30), Harness.Picture(Path.Combine(web, "2", "w.png"), 40, 30))
                            Dim out = Path.Combine(h.Dir, "out")
                            Directory.CreateDirectory(out)
                            h.Click("一時ファイルの保存確認", "OK")
@@ -65,7 +66,7 @@ Public Class ExportTests
                            h.Type("保存リスト名入力", "web")
                            Key(h.F, Keys.F5)
                            Assert.Equal(0, h.Pending)
-                           Assert.Equal({out & "\w.png"}, h.Items())
+                           Assert.Equal({out & "\w.png", out & "\w_1.png"}, h.Items())
                            Assert.Contains(out & "\w.png", File.ReadAllText(Path.Combine(h.Dir, "web.hal")))
                        End Using
                    End Sub)

@@ -87,7 +87,13 @@ Public Class ShowTests
                                titles.Add(h.F.Text)
                            Next
                            Assert.Equal(3, titles.Count)
-                           Assert.Equal({0, 1, 2}, h.F.rint.OrderBy(Function(n) n).ToArray())
+                           Dim leads As New HashSet(Of Integer)
+                           For i = 1 To 30
+                               h.F.randsakusei()
+                               Assert.Equal({0, 1, 2}, h.F.rint.OrderBy(Function(n) n).ToArray())
+                               leads.Add(h.F.rint(0))
+                           Next
+                           Assert.Equal(3, leads.Count)
                            Key(h.F, Keys.S)
                            Assert.Equal({"a.png", "b.png", "c.png"}, h.Items().Select(Function(p) Path.GetFileName(p)).ToArray())
                        End Using

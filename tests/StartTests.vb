@@ -29,14 +29,17 @@ Public Class StartTests
                            Dim old As New List(Of String) From {"""areaslide4.1""", "60", "70", "320", "240"}
                            old.AddRange(Enumerable.Repeat("50", 12))
                            old.Add("2000")
-                           old.AddRange({"#FALSE#", "#FALSE#", "0", "0"})
+                           old.AddRange({"#FALSE#", "#FALSE#", "65280", "0"})
                            old.AddRange(Enumerable.Repeat("#FALSE#", 11))
-                           old.AddRange({"#FALSE#", "0", "0", "#FALSE#", "#FALSE#", "100"})
+                           old.AddRange({"#FALSE#", "16711680", "0", "#FALSE#", "#FALSE#", "100"})
                            Assert.Equal(39, old.Count)
                            File.WriteAllText(Path.Combine(h.Dir, "areaslide.had"), String.Join(",", old) & vbCrLf)
                            h.Start()
                            Assert.Equal(New Rectangle(70, 60, 320, 240), h.F.Bounds)
-                           Assert.Equal(43, File.ReadAllText(Path.Combine(h.Dir, "areaslide.had")).Split(","c).Length - 1)
+                           Dim rewritten = File.ReadAllText(Path.Combine(h.Dir, "areaslide.had")).Split(","c)
+                           Assert.Equal(43, rewritten.Length - 1)
+                           Assert.Equal({"65280", "16711680"}, {rewritten(20), rewritten(34)})
+                           Assert.Equal(Color.Lime.ToArgb(), h.F.bc.ToArgb())
                        End Using
                    End Sub)
     End Sub
