@@ -73,8 +73,12 @@ Public Class ExitTests
             Dim area = Window("--pid " & program.Id & " --name ""^reset.png$""")
             Run("xdotool", "mousemove --window " & area & " 10 200 click 3")
             Run("xdotool", "key --window " & Window("--pid " & program.Id & " --name ""^areaslide4.2$""") & " 3")
-            Threading.Thread.Sleep(500)
-            Dim reset = Run("xdotool", "search --onlyvisible --name ^").Split(CChar(vbLf)).First(Function(w) Run("xdotool", "getwindowname " & w) = "※設定初期化")
+            Dim reset As String = Nothing
+            For i = 1 To 50
+                reset = Run("xdotool", "search --onlyvisible --name ^").Split(CChar(vbLf)).FirstOrDefault(Function(w) Run("xdotool", "getwindowname " & w) = "※設定初期化")
+                If reset IsNot Nothing Then Exit For
+                Threading.Thread.Sleep(200)
+            Next
             Run("xdotool", "mousemove --window " & reset & " 10 8 click 1")
             Run("xdotool", "mousemove --window " & Window("--name ^OK$") & " 10 8 click 1")
             Assert.True(program.WaitForExit(15000))
