@@ -147,6 +147,15 @@ Public Class Harness
         Return file
     End Function
 
+    ''' <summary>Writes a.png, b.png and c.png into Dir\pics and returns that folder.</summary>
+    Public Function Three() As String
+        Dim folder = Path.Combine(Dir, "pics")
+        For Each n In {"a", "b", "c"}
+            Picture(Path.Combine(folder, n & ".png"), 40, 30)
+        Next
+        Return folder
+    End Function
+
     Public Function Items() As String()
         Return F.ListBox1.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
     End Function

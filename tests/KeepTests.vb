@@ -7,10 +7,7 @@ Public Class KeepTests
         Harness.UI(Sub()
                        Using h As New Harness()
                            folder = h.Dir
-                           pics = Path.Combine(h.Dir, "pics")
-                           For Each n In {"a", "b", "c"}
-                               Harness.Picture(Path.Combine(pics, n & ".png"), 40, 30)
-                           Next
+                           pics = h.Three()
                            h.Start(pics)
                            Key(h.F, Keys.K)
                            Assert.True(h.F.kiokusw)

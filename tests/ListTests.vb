@@ -4,11 +4,7 @@ Public Class ListTests
     Public Sub SaveListLoadRenameCleanAndDeleteSavedLists()
         Harness.UI(Sub()
                        Using h As New Harness()
-                           Dim folder = Path.Combine(h.Dir, "pics")
-                           For Each n In {"a", "b", "c"}
-                               Harness.Picture(Path.Combine(folder, n & ".png"), 40, 30)
-                           Next
-                           h.Start(folder)
+                           h.Start(h.Three())
                            Key(h.F, Keys.Down)
                            h.Type("保存リスト名入力", "mine")
                            Key(h.F, Keys.F5)

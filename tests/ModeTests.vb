@@ -1,11 +1,7 @@
 Public Class ModeTests
 
     Private Shared Sub Open(ByVal h As Harness)
-        Dim folder = Path.Combine(h.Dir, "pics")
-        For Each n In {"a", "b", "c"}
-            Harness.Picture(Path.Combine(folder, n & ".png"), 40, 30)
-        Next
-        h.Start(folder)
+        h.Start(h.Three())
     End Sub
 
     <Fact>

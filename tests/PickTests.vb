@@ -10,11 +10,7 @@ Public Class PickTests
     Public Sub PicksAreSteppedRemovedSavedExportedAndTheWindowReopens()
         Harness.UI(Sub()
                        Using h As New Harness()
-                           Dim pics = Path.Combine(h.Dir, "pics")
-                           For Each n In {"a", "b", "c"}
-                               Harness.Picture(Path.Combine(pics, n & ".png"), 40, 30)
-                           Next
-                           h.Start(pics)
+                           h.Start(h.Three())
                            Key(h.F, Keys.Down)
                            Key(h.F, Keys.Enter)
                            Assert.True(h.F.f4sw And h.F.f4.Visible)

@@ -1,18 +1,10 @@
 Public Class ShowTests
 
-    Private Shared Function Three(ByVal h As Harness) As String
-        Dim folder = Path.Combine(h.Dir, "pics")
-        For Each n In {"a", "b", "c"}
-            Harness.Picture(Path.Combine(folder, n & ".png"), 40, 30)
-        Next
-        Return folder
-    End Function
-
     <Fact>
     Public Sub ShowAdvancesByItselfAndWrapsAtTheEnd()
         Harness.UI(Sub()
                        Using h As New Harness()
-                           h.Start(Three(h))
+                           h.Start(h.Three())
                            Down(h.F.PictureBox1, MouseButtons.Right, 10, 200)
                            Scroll(h.F.f2.TrackBarjikan, 3)
                            Assert.Equal(300, h.F.Timer1.Interval)
@@ -34,7 +26,7 @@ Public Class ShowTests
     Public Sub ArrowKeysButtonsSwipeAndSliderMoveThroughTheShow()
         Harness.UI(Sub()
                        Using h As New Harness()
-                           h.Start(Three(h))
+                           h.Start(h.Three())
                            Key(h.F, Keys.Down)
                            Assert.False(h.F.Timer1.Enabled)
                            Dim at0 = h.F.sinkou
@@ -77,7 +69,7 @@ Public Class ShowTests
     Public Sub RandomOrderVisitsEveryPictureAndSortOrdersTheList()
         Harness.UI(Sub()
                        Using h As New Harness()
-                           h.Start(Path.Combine(Three(h), "c.png"), Path.Combine(h.Dir, "pics", "a.png"), Path.Combine(h.Dir, "pics", "b.png"))
+                           h.Start(Path.Combine(h.Three(), "c.png"), Path.Combine(h.Dir, "pics", "a.png"), Path.Combine(h.Dir, "pics", "b.png"))
                            Key(h.F, Keys.Down)
                            Key(h.F, Keys.R)
                            Assert.True(h.F.randsw)
