@@ -85,7 +85,6 @@ Public Class Form1
     Public sortsw As Boolean
     Public onajisw As Boolean
     Public zenmensw As Boolean
-    Public myThread As Thread
     Public thsw As Boolean
     Public hhsw As Boolean
     Dim mmcsw As Boolean
@@ -214,9 +213,10 @@ Public Class Form1
         kiokusw = kiokusw2
 
         ' Arguments are split on spaces, so a path containing spaces arrives in pieces. A piece
-        ' with a colon or a rooted one ("\\server", "/home") starts a new path, and any other piece
-        ' is joined to the previous path with a space. Example: "C:\My Pics\a.jpg" splits into
-        ' "C:\My and Pics\a.jpg", which are joined back; the quotes are removed at the next step.
+        ' with a colon or a rooted one ("\\server", "/home") starts a new path, as does the first
+        ' piece, and any other piece is joined to the previous path with a space. Example:
+        ' "C:\My Pics\a.jpg" splits into "C:\My and Pics\a.jpg", which are joined back; the quotes
+        ' are removed at the next step.
         ddfname = Split(Command, " ")
 
         ' Splitting an empty command line gives a single empty element, so this test means
@@ -232,7 +232,7 @@ Public Class Form1
             For x = 0 To UBound(ddfname)
                 str1(0) = ddfname(x)
                 str3 = Filter(str1, ":", True)
-                If UBound(str3) < 0 And Not IO.Path.IsPathRooted(Replace(str1(0), """", "")) Then
+                If UBound(str3) < 0 And y > 0 And Not IO.Path.IsPathRooted(Replace(str1(0), """", "")) Then
                     str2(y - 1) = str2(y - 1) & " " & str1(0)
                 Else
                     ReDim Preserve str2(y)
@@ -295,10 +295,7 @@ Public Class Form1
 
         If kiokusw = True Then
             f2.ListBox2.Items.Add("記憶モード")
-            ' IsBackground keeps this thread from holding the process open at exit.
-            myThread = New Thread(AddressOf Me.kiokuyomidasi)
-            myThread.IsBackground = True
-            myThread.Start()
+            kiokuyomidasi()
             System.Windows.Forms.Application.DoEvents()
         End If
         Me.Top = mt
@@ -856,6 +853,9 @@ Public Class Form1
                             End If
                             g.Dispose()
                         Else
+                            If Not PictureBox1.Image Is Nothing Then
+                                PictureBox1.Image.Dispose()
+                            End If
                             If randsw = False Then
                                 PictureBox1.Image = Image.FromFile(Replace(CStr(ListBox1.Items(sinkou)), "\", IO.Path.DirectorySeparatorChar))
                             Else
@@ -1253,40 +1253,42 @@ Public Class Form1
             If Me.Left < l0 Then Me.Left = l0
             If Me.Left + mw > skw + l0 Then Me.Left = skw + l0 - mw
 
+            ' In full-area mode the window is the area. Only a fitted picture is placed inside
+            ' the area, so only then does the placement turn the window back into the area.
             If F1.hyoujisw = False Then
                 mt = Me.Top
                 ml = Me.Left
-            End If
-
-            Select Case haitiint
-                Case 0 '中央
-                    mt = Me.Top
-                    ml = Me.Left
-                Case 1 '左上
-                    mt = Me.Top
-                    ml = Me.Left
-                Case 2 '右上
-                    mt = Me.Top
-                    ' Example: with area width 400, picture width 300 and window left 600, ml
-                    ' becomes 300 - 400 + 600 = 500, so both right edges sit at 900.
-                    ml = (gw - mw) + Me.Left
-                Case 3 '左下
-                    If gh = mh Then
+            Else
+                Select Case haitiint
+                    Case 0 '中央
                         mt = Me.Top
                         ml = Me.Left
-                    Else
-                        mt = (gh - mh) + Me.Top
-                        ml = Me.Left
-                    End If
-                Case 4 '右下
-                    If gh = mh Then
+                    Case 1 '左上
                         mt = Me.Top
+                        ml = Me.Left
+                    Case 2 '右上
+                        mt = Me.Top
+                        ' Example: with area width 400, picture width 300 and window left 600, ml
+                        ' becomes 300 - 400 + 600 = 500, so both right edges sit at 900.
                         ml = (gw - mw) + Me.Left
-                    Else
-                        mt = (gh - mh) + Me.Top
-                        ml = Me.Left
-                    End If
-            End Select
+                    Case 3 '左下
+                        If gh = mh Then
+                            mt = Me.Top
+                            ml = Me.Left
+                        Else
+                            mt = (gh - mh) + Me.Top
+                            ml = Me.Left
+                        End If
+                    Case 4 '右下
+                        If gh = mh Then
+                            mt = Me.Top
+                            ml = (gw - mw) + Me.Left
+                        Else
+                            mt = (gh - mh) + Me.Top
+                            ml = Me.Left
+                        End If
+                End Select
+            End If
 
             ' The top slider runs opposite to the screen: with Maximum 1000, mt 200 and t0 0 it
             ' shows 800.
@@ -1327,13 +1329,14 @@ Public Class Form1
         End If
 
         ' With hhsw False the window position is taken as the area corner. Otherwise the timer
-        ' state and the hyoujisw value saved when the drag began are put back.
+        ' state and the hyoujisw value saved when the drag began are put back, once.
         If hhsw = False Then
             mt = Me.Top
             ml = Me.Left
         Else
             Timer1.Enabled = thsw
             hyoujisw = hhsw
+            hhsw = False
         End If
 
         f2.f2set()
@@ -2142,7 +2145,6 @@ Public Class Form1
 
             Timer1.Enabled = smt1sw
             Me.TopMost = smtmsw
-            hyoujisw = smhsw
 
             kierusw = smkierusw
 
@@ -2156,12 +2158,13 @@ Public Class Form1
             f2.koteiset()
 
             ' An odd number of swaps in small mode is undone first: areakirikae puts the alternate
-            ' layout back into mt3..mh3. Only then are mt..mh restored from mts..mhs, which a
-            ' later swap would overwrite.
+            ' layout back into mt3..mh3 and hyoujisw2. Only then are hyoujisw and mt..mh restored
+            ' from smhsw and mts..mhs, which a later swap would overwrite.
             If smaksw = True Then
                 areakirikae()
             End If
 
+            hyoujisw = smhsw
             mt = mts
             ml = mls
             mw = mws

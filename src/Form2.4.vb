@@ -423,11 +423,15 @@ Partial Public Class Form2
                 fname = F1.cd & "\" & name & ".hal"
                 lyfname = fname
                 ' Dir returns the bare file name only when the file exists. The overwrite prompt
-                ' is an InputBox: an empty answer cancels, and any other name saves under that
-                ' name.
+                ' is an InputBox offering the same name: an empty answer cancels, a name with an
+                ' invalid character is refused as above, and any other name saves under that name.
                 If Dir(fname) = name & ".hal" Then '同名のリストがあるならば
-                    name = InputBox("同名のリストがあります。" & vbCrLf & "上書きしますか？", "areaslide4.2 再生リスト上書き確認", listname)
-                    If name <> "" Then
+                    name = InputBox("同名のリストがあります。" & vbCrLf & "上書きしますか？", "areaslide4.2 再生リスト上書き確認", name)
+                    If name.IndexOfAny(Path.GetInvalidFileNameChars) >= 0 Then
+                        chksw = True
+                        ksw2 = True
+                        MsgBox("ファイル名に使用できない文字が含まれています。", MsgBoxStyle.Exclamation, "areaslide4.2 リスト名登録不可能")
+                    ElseIf name <> "" Then
                         fname = F1.cd & "\" & name & ".hal"
                         listname = name
                         lyfname = fname
@@ -648,11 +652,11 @@ Partial Public Class Form2
         lr()
     End Sub
     ''' <summary>
-    ''' Renames the selected list's .hal file in F1.cd. An empty answer cancels. The lists are
-    ''' rebuilt afterwards either way.
+    ''' Renames the selected list's .hal file in F1.cd. An empty answer cancels, and a refused name
+    ''' is reported. The lists are rebuilt afterwards either way.
     ''' </summary>
     Public Sub lr()
-        If ListBox1.Items.Count > 0 Then
+        If ListBox1.SelectedItems.Count = 1 Then
             Dim ksw As Boolean = F1.settm
             F1.settm = False
             Me.TopMost = False
@@ -667,7 +671,12 @@ Partial Public Class Form2
             Dim newname As String = InputBox("新しいリスト名を入力して下さい。", "areaslide4.2 リスト名変更", ListBox1.SelectedItem)
             If newname <> "" Then
                 Dim newfname As String = F1.cd & "\" & newname & ".hal"
-                Rename(oldfname, newfname)
+                ' Rename refuses a name that is taken or cannot be a file name.
+                Try
+                    Rename(oldfname, newfname)
+                Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "areaslide4.2 リスト名変更")
+                End Try
             End If
             F1.settm = ksw
             Me.TopMost = ksw
@@ -685,20 +694,21 @@ Partial Public Class Form2
         End If
     End Sub
     Public Sub ly()
-        ' The selected name is only added to ListBox2 while the label does not show the loading
-        ' message.
-        yomikomityuu(ListBox1.SelectedIndex)
-        lb1 = ListBox1.SelectedItem
-        If Labellistcount.Text <> "ただいま読み込み中です。" Then
-            ListBox2.Items.Add(lb1)
-        End If
-        ' The load runs on a worker thread that is not waited for. DoEvents only processes the
-        ' messages already queued, so Timer1 starts only if v is already above 0 at that moment.
-        Dim listyomikomithread As New Threading.Thread(AddressOf listyomikomi)
-        listyomikomithread.Start()
-        Application.DoEvents()
-        If v > 0 Then
-            F1.Timer1.Enabled = True
+        ' Only a selected list is loaded. The selected name is only added to ListBox2 while the
+        ' label does not show the loading message.
+        If ListBox1.SelectedItems.Count = 1 Then
+            yomikomityuu(ListBox1.SelectedIndex)
+            lb1 = ListBox1.SelectedItem
+            If Labellistcount.Text <> "ただいま読み込み中です。" Then
+                ListBox2.Items.Add(lb1)
+            End If
+            ' licount, at the end of the load, leaves the list's picture count in v, so Timer1
+            ' starts when the list holds any picture.
+            listyomikomi()
+            Application.DoEvents()
+            If v > 0 Then
+                F1.Timer1.Enabled = True
+            End If
         End If
         f6sw = False
         f2set()

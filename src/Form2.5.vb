@@ -73,11 +73,10 @@ Partial Public Class Form2
                     Dim sr5 As String = ListBox1.SelectedIndex
                     Dim Filter5 As String()
                     ' Filter keeps the entries of yt whose text contains the selected index as a
-                    ' substring, so index 1 also matches 11. UBound is 0 only when exactly one
-                    ' entry matches and -1 when none does. Only the single-match case shows the
-                    ' loading label.
+                    ' substring, so index 1 also matches 11. The loading label shows when one of
+                    ' them is the selected index itself.
                     Filter5 = Filter(yt, sr5, True)
-                    If UBound(Filter5) = 0 Then
+                    If Array.IndexOf(Filter5, sr5) >= 0 Then
                         Labellistcount.Text = "ただいま読み込み中です。"
                     Else
                         Dim path1 As String = F1.cd & "\" & ListBox1.SelectedItem & ".hal"
@@ -178,13 +177,13 @@ Partial Public Class Form2
     End Sub
 
 	Public Sub ld()
-		If ListBox1.Items.Count > 0 Then
+		If ListBox1.SelectedItems.Count = 1 Then
 			' The slideshow timer is paused while the confirmation dialog is open and restored to
 			' its previous state afterwards.
 			Dim timer1saiki As Boolean = F1.Timer1.Enabled
 			F1.Timer1.Enabled = False
 			Dim myBtn4 As MsgBoxResult
-			myBtn4 = MsgBox("選択したリストファイルを削除します。" & vbCrLf & "よろしいですか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "areaslide4.2 再生リスト削除確認")
+			myBtn4 = MsgBox("選択したリストファイルを削除します。" & vbCrLf & "よろしいですか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "areaslide4.2 再生リスト削除確認")
 			' 1 is MsgBoxResult.Ok.
 			If myBtn4 = 1 Then
                 Dim path3 As String = F1.cd & "\" & ListBox1.SelectedItem & ".hal"

@@ -3,11 +3,13 @@ Partial Public Class Form2
 
 #Region "キー入力遷移とマウスホイールイベントの発生"
     ''' <summary>
-    ''' The base handler is never called and every path returns False, so Tab and the arrow keys
-    ''' never move focus between controls on this form.
+    ''' The base handler is never called, so Tab and the arrow keys never move focus between
+    ''' controls on this form. An arrow handled here returns True, so it does not reach
+    ''' Form2_KeyDown as well. Like Form2_KeyDown, it ignores every key while F1.kmsw or F1.bsw
+    ''' is set.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        If TrackBar1.Focus Then Exit Function
+        If TrackBar1.Focused Or F1.kmsw Or F1.bsw Then Exit Function
         Dim k As System.Windows.Forms.Keys
 
         'キー値をKeyCodeでマスクしたのでターゲットキーの時だけ反応する。
@@ -31,6 +33,7 @@ Partial Public Class Form2
             F1.Timer1.Enabled = b
             ' A manual step clears f6sw, which re-enables Up and Down.
             F1.f2.f6sw = False
+            Return True
 
         ElseIf k = Keys.Right Then
             If F1.f2.keysw Then Exit Function
@@ -45,6 +48,7 @@ Partial Public Class Form2
             F1.hyouji()
             F1.Timer1.Enabled = b
             F1.f2.f6sw = False
+            Return True
 
         ElseIf k = Keys.Up Then
             If F1.f2.f6sw Or F1.f2.keysw Then Exit Function
@@ -56,10 +60,12 @@ Partial Public Class Form2
 
             F1.hyouji()
             F1.Timer1.Enabled = True
+            Return True
 
         ElseIf k = Keys.Down Then
             If F1.f2.f6sw Or F1.f2.keysw Then Exit Function
             F1.Timer1.Enabled = False
+            Return True
 
         End If
         Exit Function
@@ -90,12 +96,11 @@ Partial Public Class Form2
             chksw = True
         End If
 
+        ' The inner call asks about a cancel itself. InputBox also returns an empty string when its
+        ' Cancel button is pressed, so both cases lead to the question here.
         If chksw = True Then
             kakinamechk(True)
-        End If
-        ' InputBox also returns an empty string when its Cancel button is pressed, so both cases
-        ' lead here.
-        If renname = "" Then
+        ElseIf renname = "" Then
             Dim yn As MsgBoxResult
             yn = MsgBox("書出しをキャンセルしますか？", MsgBoxStyle.YesNo, "areaslide4.2 書出し確認")
             If yn = MsgBoxResult.No Then
@@ -229,7 +234,7 @@ Partial Public Class Form2
 
                 ' When b is True the confirmation is skipped and the item is removed directly.
                 If b = False Then r = MsgBox("""" & filename & """を削除します。" & vbNewLine & "よろしいですか？", _
-                                 MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "areaslide4.2 登録フォルダー削除確認")
+                                 MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "areaslide4.2 登録フォルダー削除確認")
                 If r = MsgBoxResult.Ok Or b = True Then
                     Dim t As Integer
                     t = ListBox3.SelectedIndex

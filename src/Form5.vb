@@ -408,10 +408,12 @@ Public Class Form5
     ''' <summary>
     ''' Arrow keys arrive here as dialog keys. Each branch repeats the matching branch in
     ''' Form5_KeyDown, so change both together. A handled arrow returns True, so it does not reach
-    ''' Form5_KeyDown as well; MyBase.ProcessDialogKey is never called.
+    ''' Form5_KeyDown as well; MyBase.ProcessDialogKey is never called. Like Form5_KeyDown, it
+    ''' ignores every key while F1.kmsw or F1.bsw is set.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Dim c1, c2 As Boolean
+        If F1.kmsw Or F1.bsw Then Exit Function
         Select Case keyData And Keys.KeyCode
             Case Keys.Left
                 If F1.f2.keysw = False Then

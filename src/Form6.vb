@@ -69,9 +69,14 @@ Public Class Form6
                 ' The list file exists when Dir returns its bare name.
                 If Dir(savfn) = infn & ".hal" Then
                     ' The box is prefilled with the same name. Cancel or a blank answer skips
-                    ' writing; any other answer is used as the new name.
+                    ' writing, a name with an invalid character is refused as above, and any other
+                    ' answer is used as the new name.
                     infn = InputBox("同名のリストがあります。" & vbCrLf & "上書きしますか？", "areaslide4.2 再生リスト上書き確認", infn)
-                    If infn <> "" Then
+                    If infn.IndexOfAny(c) >= 0 Then
+                        f7in = True
+                        thn = True
+                        MsgBox("ファイル名に使用できない文字が含まれています。", MsgBoxStyle.Exclamation, "areaslide4.2 リスト名登録不可能")
+                    ElseIf infn <> "" Then
                         savfn = F1.cd & "\" & infn & ".hal"
                     Else
                         thn = True
@@ -203,6 +208,11 @@ Public Class Form6
                                     If kakifld(i) <> kakifname Then
                                         FileCopy(kakifld(i), kakifname)
                                         Dim g As Integer
+                                        For g = 0 To F1.f4.ListBox1.Items.Count - 1
+                                            If F1.f4.ListBox1.Items(g) = kakifld(i) Then
+                                                F1.f4.ListBox1.Items(g) = kakifname
+                                            End If
+                                        Next g
                                         For g = 0 To F1.ListBox1.Items.Count - 1
                                             If F1.ListBox1.Items(g) = kakifld(i) Then
                                                 F1.ListBox1.Items(g) = kakifname
@@ -222,6 +232,11 @@ Public Class Form6
                                 If kakifld(i) <> kafn Then
                                     FileCopy(kakifld(i), kafn)
                                     Dim g As Integer
+                                    For g = 0 To F1.f4.ListBox1.Items.Count - 1
+                                        If F1.f4.ListBox1.Items(g) = kakifld(i) Then
+                                            F1.f4.ListBox1.Items(g) = kafn
+                                        End If
+                                    Next g
                                     For g = 0 To F1.ListBox1.Items.Count - 1
                                         If F1.ListBox1.Items(g) = kakifld(i) Then
                                             F1.ListBox1.Items(g) = kafn
@@ -361,7 +376,8 @@ Public Class Form6
                             Dim kafn As String
                             For i = 0 To UBound(kakifld)
                                 kafn = kakidir & "\" & System.IO.Path.GetFileName(kakifld(i))
-                                FileCopy(kakifld(i), kafn)
+                                ' A picture already in the chosen folder is not copied onto itself.
+                                If kakifld(i) <> kafn Then FileCopy(kakifld(i), kafn)
                                 Dim g As Integer
                                 For g = 0 To F1.f4.ListBox1.Items.Count - 1
                                     If F1.f4.ListBox1.Items(g) = kakifld(i) Then
@@ -445,13 +461,12 @@ Public Class Form6
         Else
             f7in = True
         End If
-        If f7in = True Then
-            ' Repeats until a name with no invalid characters is given. The check below then sees
-            ' the name from the inner call.
-            kakinamechk(True)
-        End If
         Dim nocancel As MsgBoxResult
-        If renname = "" Then
+        If f7in = True Then
+            ' Repeats until a name with no invalid characters is given. The inner call asks about
+            ' a cancel itself.
+            kakinamechk(True)
+        ElseIf renname = "" Then
             nocancel = MsgBox("書出しをキャンセルしますか？", MsgBoxStyle.YesNo, "areaslide4.2 書出し確認")
             ' No means the user still wants to export, so the name is asked for again.
             If nocancel = MsgBoxResult.No Then

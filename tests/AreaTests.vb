@@ -34,6 +34,29 @@ Public Class AreaTests
     End Sub
 
     <Fact>
+    Public Sub DraggedFittedPictureLeavesTheAreaWhereItIsDroppedAndItsModeOnce()
+        Harness.UI(Sub()
+                       Using h As New Harness()
+                           h.Start(Harness.Picture(Path.Combine(h.Dir, "pics", "wide.png"), 40, 30))
+                           Key(h.F, Keys.Down)
+                           Key(h.F, Keys.H)
+                           Key(h.F, Keys.NumPad3)
+                           Down(h.F.PictureBox1, MouseButtons.Left, 100, 200)
+                           Move(h.F.PictureBox1, MouseButtons.Left, 130, 310)
+                           Up(h.F.PictureBox1, MouseButtons.Left, 130, 310)
+                           Assert.Equal(New Point(80, 160), New Point(h.F.ml, h.F.mt))
+                           Assert.True(h.F.hyoujisw)
+                           Key(h.F, Keys.H)
+                           Key(h.F, Keys.Up)
+                           Down(h.F.PictureBox1, MouseButtons.Left, 100, 200)
+                           Up(h.F.PictureBox1, MouseButtons.Left, 100, 200)
+                           Assert.False(h.F.hyoujisw)
+                           Assert.True(h.F.Timer1.Enabled)
+                       End Using
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SpaceMaximizesAndRestoresAndTwiceSwapsToTheSecondArea()
         Harness.UI(Sub()
                        Using h As New Harness()

@@ -56,8 +56,12 @@ Public Class Harness
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
-    ''' <summary>Starts Form1 in Dir with these command-line arguments, as the program starts.</summary>
+    ''' <summary>
+    ''' Starts Form1 in Dir with these command-line arguments, as the program starts. A control used
+    ''' from another thread than its own throws, as on Windows under a debugger.
+    ''' </summary>
     Public Sub Start(ParamArray args As String())
+        Control.CheckForIllegalCrossThreadCalls = True
         Dim argv As New List(Of String) From {Path.Combine(Dir, "areaslide.exe")}
         argv.AddRange(args)
         mono_runtime_set_main_args(argv.Count, argv.ToArray())

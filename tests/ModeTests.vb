@@ -20,6 +20,13 @@ Public Class ModeTests
                            Assert.False(h.F.smsw)
                            Assert.Equal(New Rectangle(50, 50, 300, 300), h.F.Bounds)
                            Assert.False(h.F.Timer1.Enabled Or h.F.TopMost)
+                           ' A swap of areas while small is undone on the way back.
+                           Key(h.F, Keys.H)
+                           Key(h.F, Keys.F10)
+                           Key(h.F, Keys.D3)
+                           h.F.f2.Buttonarea.PerformClick()
+                           h.F.f2.Buttonsm.PerformClick()
+                           Assert.True(h.F.hyoujisw)
                        End Using
                    End Sub)
     End Sub
@@ -35,6 +42,7 @@ Public Class ModeTests
                            Assert.Equal(0.0, h.F.Opacity + h.F.f3.Opacity + h.F.f2.Opacity)
                            Assert.False(h.F.Timer1.Enabled)
                            Key(h.F, Keys.Right)
+                           DialogKey(h.F.f5, Keys.Right)
                            Assert.Equal(at, h.F.sinkou)
                            Key(h.F, Keys.Z)
                            Harness.Pump(800)
@@ -48,6 +56,8 @@ Public Class ModeTests
                            at = h.F.sinkou
                            Key(h.F, Keys.Right)
                            Key(h.F.f2, Keys.Right)
+                           DialogKey(h.F.f2, Keys.Right)
+                           DialogKey(h.F.f5, Keys.Right)
                            Assert.Equal(at, h.F.sinkou)
                            h.F.f2.CheckBoxkeymukou.Checked = False
                            Key(h.F, Keys.Right)

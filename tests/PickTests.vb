@@ -33,6 +33,12 @@ Public Class PickTests
                            Press(Harness.Find(Of Button)(Menu(h), "リスト保存"))
                            Assert.False(h.F.f4.f6sw)
                            Assert.StartsWith("2,", File.ReadAllText(Path.Combine(h.Dir, "picks.hal")))
+                           h.Type("保存リスト名入力", "picks")
+                           h.Type("上書き確認", "p/q")
+                           h.Click("登録不可能", "OK")
+                           h.Type("保存リスト名入力", "")
+                           Press(Harness.Find(Of Button)(Menu(h), "リスト保存"))
+                           Assert.Equal(0, h.Pending)
                            Down(h.F.PictureBox1, MouseButtons.Right, 10, 200)
                            Key(h.F.f2, Keys.D2)
                            Key(h.F.f2, Keys.F4)
@@ -57,6 +63,13 @@ Public Class PickTests
                            Assert.Equal(0, h.Pending)
                            Assert.True(File.Exists(out & "\z-0001.png"))
                            Assert.Contains(out & "\z-0001.png", h.F.f4.ListBox1.Items.Cast(Of String))
+                           copies = h.F.f4.ListBox1.Items.Cast(Of String).ToArray()
+                           h.Click("リネーム確認", "No")
+                           h.Pick("書出すフォルダー", Path.Combine(out, "x"))
+                           h.Click("同名ファイルの確認", "そのままの名前")
+                           Press(Harness.Find(Of Button)(Menu(h), "フォルダー書出し"))
+                           Assert.Equal(0, h.Pending)
+                           Assert.Equal(copies, h.F.f4.ListBox1.Items.Cast(Of String).ToArray())
 
                            h.F.f4.Close()
                            Assert.False(h.F.f4sw Or h.F.f4.Visible)
@@ -64,6 +77,32 @@ Public Class PickTests
                            Key(h.F, Keys.Enter)
                            Assert.True(h.F.f4.Visible)
                            Assert.Equal(1, h.F.f4.ListBox1.Items.Count)
+                       End Using
+                   End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData("名前を変更", "new.png")>
+    <InlineData("そのままの名前", "w.png")>
+    Public Sub PickedTemporaryInternetPicturesAreSavedWhereTheyWereExported(ByVal answer As String, ByVal copied As String)
+        Harness.UI(Sub()
+                       Using h As New Harness()
+                           h.Start()
+                           Drop(h.F.PictureBox1, Harness.Picture(Path.Combine(h.Dir, "Temporary Internet Files", "w.png"), 40, 30))
+                           Key(h.F, Keys.Down)
+                           Key(h.F, Keys.Enter)
+                           Dim out = Path.Combine(h.Dir, "out")
+                           Harness.Picture(Path.Combine(out, "w.png"), 10, 10)
+                           h.Click("一時ファイルの保存確認", "OK")
+                           h.Click("リネーム確認", "No")
+                           h.Pick("一時ファイルを書出す", Path.Combine(out, "x"))
+                           h.Click("同名ファイルの確認", answer)
+                           If copied = "new.png" Then h.Type("リネームファイル名入力", "new")
+                           h.Type("保存リスト名入力", "picks")
+                           Press(Harness.Find(Of Button)(Menu(h), "リスト保存"))
+                           Assert.Equal(0, h.Pending)
+                           Assert.Equal({out & "\" & copied}, h.F.f4.ListBox1.Items.Cast(Of String).ToArray())
+                           Assert.Contains(out & "\" & copied, File.ReadAllText(Path.Combine(h.Dir, "picks.hal")))
                        End Using
                    End Sub)
     End Sub

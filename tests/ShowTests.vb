@@ -47,6 +47,7 @@ Public Class ShowTests
                            Assert.Equal((at0 + 1) Mod 3, h.F.sinkou)
                            DialogKey(h.F.f2, Keys.Right)
                            Assert.Equal((at0 + 2) Mod 3, h.F.sinkou)
+                           Assert.False(h.F.f2.TrackBar1.Focused)
                            DialogKey(h.F.f2, Keys.Left)
                            Assert.Equal((at0 + 1) Mod 3, h.F.sinkou)
                            Scroll(h.F.f2.TrackBar1, 0)
