@@ -1328,12 +1328,13 @@ Public Class Form1
             End If
         End If
 
-        ' With hhsw False the window position is taken as the area corner. Otherwise the timer
-        ' state and the hyoujisw value saved when the drag began are put back, once.
-        If hhsw = False Then
+        ' With hhsw False in full-area mode the window position is taken as the area corner; a
+        ' fitted picture's window only lies inside the area. With hhsw True the timer state and
+        ' the hyoujisw value saved when the drag began are put back, once.
+        If hhsw = False And hyoujisw = False Then
             mt = Me.Top
             ml = Me.Left
-        Else
+        ElseIf hhsw = True Then
             Timer1.Enabled = thsw
             hyoujisw = hhsw
             hhsw = False

@@ -675,7 +675,7 @@ Partial Public Class Form2
                 Try
                     Rename(oldfname, newfname)
                 Catch ex As Exception
-                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "areaslide4.2 リスト名変更")
+                    MsgBox("リスト名を変更できませんでした。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "areaslide4.2 リスト名変更")
                 End Try
             End If
             F1.settm = ksw

@@ -34,13 +34,16 @@ Public Class AreaTests
     End Sub
 
     <Fact>
-    Public Sub DraggedFittedPictureLeavesTheAreaWhereItIsDroppedAndItsModeOnce()
+    Public Sub FittedPictureClickedOrDraggedKeepsTheAreaWhereItIsPutAndItsModeOnce()
         Harness.UI(Sub()
                        Using h As New Harness()
                            h.Start(Harness.Picture(Path.Combine(h.Dir, "pics", "wide.png"), 40, 30))
                            Key(h.F, Keys.Down)
                            Key(h.F, Keys.H)
                            Key(h.F, Keys.NumPad3)
+                           Down(h.F.PictureBox1, MouseButtons.Left, 100, 100)
+                           Up(h.F.PictureBox1, MouseButtons.Left, 100, 100)
+                           Assert.Equal(New Point(50, 50), New Point(h.F.ml, h.F.mt))
                            Down(h.F.PictureBox1, MouseButtons.Left, 100, 200)
                            Move(h.F.PictureBox1, MouseButtons.Left, 130, 310)
                            Up(h.F.PictureBox1, MouseButtons.Left, 130, 310)
