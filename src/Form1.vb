@@ -1,5 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
 Imports System.Threading
 
 Public Class Form1
@@ -12,7 +10,6 @@ Public Class Form1
     Public gl As Integer
     Public gw As Integer
     Public gh As Integer
-    Dim ghi As Short
     Public mt As Integer = 50
     Public ml As Integer = 50
     Public mw As Integer = 300
@@ -1167,7 +1164,7 @@ Public Class Form1
         ' A left press in the top quarter of the picture height starts a swipe instead of a drag.
         ' PictureBox1_MouseUp then goes to the next or previous picture when the release is more
         ' than 10 pixels to the right or left.
-        If e.Button = MouseButtons.Left And y < gh / 4 And e.Button = MouseButtons.Left Then
+        If e.Button = MouseButtons.Left And y < gh / 4 Then
             nextsw = True
         ElseIf e.Button = MouseButtons.Left Then
             mmsw = True
@@ -1205,8 +1202,8 @@ Public Class Form1
             If mmsw = True And saidaisw = False And koteisw = False Then
                 ' e.X and e.Y are relative to the picture box, which moves with the window, so
                 ' adding the offset from the grab point keeps the cursor on the same spot.
-                Me.Left = Me.Left + (e.X) - (x)
-                Me.Top = Me.Top + (e.Y) - (y)
+                Me.Left = Me.Left + e.X - x
+                Me.Top = Me.Top + e.Y - y
                 F1move()
 
                 f3.Top = Me.Top
@@ -1234,10 +1231,10 @@ Public Class Form1
     ''' </summary>
     Public Sub F1move()
         Dim skw, skh As Integer
-        skh = Screen.GetBounds(CType(Me, Control)).Height
-        skw = Screen.GetBounds(CType(Me, Control)).Width
-        t0 = Screen.GetBounds(CType(Me, Control)).Top
-        l0 = Screen.GetBounds(CType(Me, Control)).Left
+        skh = Screen.GetBounds(Me).Height
+        skw = Screen.GetBounds(Me).Width
+        t0 = Screen.GetBounds(Me).Top
+        l0 = Screen.GetBounds(Me).Left
 
         If ListBox1.Items.Count = 0 Then
             gw = mw
@@ -1392,8 +1389,8 @@ Public Class Form1
     ''' back.
     ''' </summary>
     Public Sub areakirikae()
-        t0 = Screen.GetBounds(CType(Me, Control)).Top
-        l0 = Screen.GetBounds(CType(Me, Control)).Left
+        t0 = Screen.GetBounds(Me).Top
+        l0 = Screen.GetBounds(Me).Left
 
         ' smaksw flips on every swap, so shuushuu2 can tell whether an odd number of swaps
         ' happened in small mode.
@@ -1403,26 +1400,22 @@ Public Class Form1
             smaksw = False
         End If
 
-        Dim mu, hu, wu, tu, ht0, hl0 As Integer
+        Dim mu, hu, wu, tu As Integer
         mu = mt
         hu = ml
         wu = mw
         tu = mh
-        ht0 = t0
-        hl0 = l0
         mt = mt3
         ml = ml3
         mw = mw3
         mh = mh3
-        t0 = ht0
-        l0 = hl0
         mt3 = mu
         ml3 = hu
         mw3 = wu
         mh3 = tu
         ' t03 and l03 record the screen origin at the time of the swap.
-        t03 = ht0
-        l03 = hl0
+        t03 = t0
+        l03 = l0
 
         Dim hy As Boolean
         hy = hyoujisw
@@ -1461,10 +1454,10 @@ Public Class Form1
     ''' </summary>
     Public Sub moniset()
         Dim skw, skh As Integer
-        skh = Screen.GetBounds(CType(F1, Control)).Height
-        skw = Screen.GetBounds(CType(F1, Control)).Width
-        t0 = Screen.GetBounds(CType(F1, Control)).Top
-        l0 = Screen.GetBounds(CType(F1, Control)).Left
+        skh = Screen.GetBounds(F1).Height
+        skw = Screen.GetBounds(F1).Width
+        t0 = Screen.GetBounds(F1).Top
+        l0 = Screen.GetBounds(F1).Left
         If F1.Top < t0 Then F1.Top = t0
         If F1.Top + mh > skh + t0 Then F1.Top = skh + t0 - mh
         If F1.Left < l0 Then F1.Left = l0
@@ -1853,10 +1846,10 @@ Public Class Form1
             mw2 = mw
             mh2 = mh
 
-            mt = 0 + t0
-            ml = 0 + l0
-            mw = Screen.GetBounds(CType(F1, Control)).Width
-            mh = Screen.GetBounds(CType(F1, Control)).Height
+            mt = t0
+            ml = l0
+            mw = Screen.GetBounds(F1).Width
+            mh = Screen.GetBounds(F1).Height
 
 
             f2.Labelhaba.Enabled = False
@@ -1890,8 +1883,8 @@ Public Class Form1
             mw = mw2
             mh = mh2
 
-            f2.TrackBarhaba.Maximum = Screen.GetBounds(CType(F1, Control)).Width
-            f2.TrackBartakasa.Maximum = Screen.GetBounds(CType(F1, Control)).Height
+            f2.TrackBarhaba.Maximum = Screen.GetBounds(F1).Width
+            f2.TrackBartakasa.Maximum = Screen.GetBounds(F1).Height
             f2.TrackBarhaba.Value = mw
             f2.TrackBartakasa.Value = mh
 
@@ -1951,8 +1944,8 @@ Public Class Form1
     Private Sub PictureBox1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseEnter
         Dim skh, skw As Integer
         Dim mxk As Boolean
-        skh = Screen.GetBounds(CType(Me, Control)).Height
-        skw = Screen.GetBounds(CType(Me, Control)).Width
+        skh = Screen.GetBounds(Me).Height
+        skw = Screen.GetBounds(Me).Width
 
         ' mxk is True when the area is exactly the screen size; like maximizing, this prevents
         ' hiding.
@@ -2007,8 +2000,8 @@ Public Class Form1
         Dim kursorx, kursory As Integer
         Dim keturesw As Boolean
 
-        kursorx = CInt(Cursor.Position.X.ToString)
-        kursory = CInt(Cursor.Position.Y.ToString)
+        kursorx = Cursor.Position.X
+        kursory = Cursor.Position.Y
 
         keturesw = False
         If hyoujisw = False Then
@@ -2198,10 +2191,10 @@ Public Class Form1
         Dim skw, skh As Integer
 
         f2.Timer2.Enabled = False
-        skh = Screen.GetBounds(CType(F1, Control)).Height
-        skw = Screen.GetBounds(CType(F1, Control)).Width
-        t0 = Screen.GetBounds(CType(F1, Control)).Top
-        l0 = Screen.GetBounds(CType(F1, Control)).Left
+        skh = Screen.GetBounds(F1).Height
+        skw = Screen.GetBounds(F1).Width
+        t0 = Screen.GetBounds(F1).Top
+        l0 = Screen.GetBounds(F1).Left
         ms = False
 
         If F1.Top < t0 Then F1.Top = t0
@@ -2257,8 +2250,8 @@ Public Class Form1
 
     Private Sub Timer6_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer6.Tick
         Dim t0tmp, l0tmp As Integer
-        t0tmp = Screen.GetBounds(CType(F1, Control)).Top
-        l0tmp = Screen.GetBounds(CType(F1, Control)).Left
+        t0tmp = Screen.GetBounds(F1).Top
+        l0tmp = Screen.GetBounds(F1).Left
         If t0tmp <> t0 Or l0tmp <> l0 Then
             f2.bs()
             f2.f2set()

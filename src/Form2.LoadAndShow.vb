@@ -43,8 +43,8 @@ Partial Public Class Form2
     ''' </summary>
     Public Sub f2set()
         Dim skw, skh As Integer
-        skw = Screen.GetBounds(CType(F1, Control)).Width
-        skh = Screen.GetBounds(CType(F1, Control)).Height
+        skw = Screen.GetBounds(F1).Width
+        skh = Screen.GetBounds(F1).Height
 
         TrackBar1.Maximum = Math.Max(F1.ListBox1.Items.Count - 1, 0)
         tbset(TrackBar1, F1.sinkou)
