@@ -554,7 +554,7 @@ Public Class Form1
                 If Not f Then
                     MsgBox(CStr(u) & "枚の画像が見つかりませんでした。", MsgBoxStyle.Exclamation, "areaslide4.2 ファイルがありません")
                 Else
-                    MsgBox(CStr(u) & "枚の画像が見つかりませんでした。" & Chr(13) & Chr(10) & _
+                    MsgBox(CStr(u) & "枚の画像が見つかりませんでした。" & vbCrLf & _
                            "参照先のコンピュータの接続を確認して下さい。", MsgBoxStyle.Exclamation, "areaslide4.2 ファイルがありません")
                 End If
             End If

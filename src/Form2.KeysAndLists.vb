@@ -322,7 +322,7 @@ Partial Public Class Form2
             If F1.ListBox1.Items.Count = 0 Then
                 F1.PictureBox1.Refresh()
                 F1.f3.PictureBox1.Refresh()
-                F1.Text = "areaslide4.2"
+                F1.Text = Form1.apname
             End If
             ' The order is rebuilt after every removal, and only then is the image redrawn.
             F1.randsakusei()
@@ -368,7 +368,7 @@ Partial Public Class Form2
             F1.sinkou = 0
             f2set()
             Labelsinkouhyouji.Text = "0/0"
-            F1.Text = "areaslide4.2"
+            F1.Text = Form1.apname
             ListBox2.Items.Clear()
             ListBox4.Items.Clear()
             Labelyomifldname.Text = ""

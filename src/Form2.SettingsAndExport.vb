@@ -184,8 +184,7 @@ Partial Public Class Form2
 			F1.Timer1.Enabled = False
 			Dim myBtn4 As MsgBoxResult
 			myBtn4 = MsgBox("選択したリストファイルを削除します。" & vbCrLf & "よろしいですか？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "areaslide4.2 再生リスト削除確認")
-			' 1 is MsgBoxResult.Ok.
-			If myBtn4 = 1 Then
+			If myBtn4 = MsgBoxResult.Ok Then
                 Dim path3 As String = F1.cd & "\" & ListBox1.SelectedItem & ".hal"
                 Kill(path3)
 				Dim listsi As Integer = ListBox1.SelectedIndex
@@ -349,7 +348,7 @@ Partial Public Class Form2
 
     Private Sub CheckBoxrand_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxrand.CheckedChanged
 		F1.randsw = CheckBoxrand.CheckState
-		If F1.randsw = 0 Then F1.sinkou = F1.rint(F1.sinkou)
+		If F1.randsw = False Then F1.sinkou = F1.rint(F1.sinkou)
     End Sub
 
 #End Region

@@ -114,9 +114,8 @@ Public Class Form5
                 End If
                 Exit Sub
             End If
-            ' For a Boolean, comparing with Nothing is the same as comparing with False, so every
-            ' key except Z is ignored while bsw is True.
-            If F1.bsw = Nothing Then
+            ' Every key except Z is ignored while bsw is True.
+            If F1.bsw = False Then
                 Select Case e.KeyCode
                     Case Keys.Up
                         If F1.f2.f6sw = False And F1.f2.keysw = False Then
