@@ -6,8 +6,8 @@ Public Class Form1
     Public Const apname As String = "areaslide4.2"
     Dim fname As String
     Public ddfname() As String
-    Public gt As Integer
     Public gl As Integer
+    Public gt As Integer
     Public gw As Integer
     Public gh As Integer
     Public mt As Integer = 50
@@ -614,20 +614,20 @@ Public Class Form1
                     Me.PictureBox1.BackColor = bc
                     f3.PictureBox1.BackColor = bc
                     gh = mh
-                    ' gt is passed to DrawImage as the x offset and gl as the y offset, so a tall
-                    ' picture's horizontal margin goes into gt. Example: a 600x600 picture in a
-                    ' 400x200 area gives gh 200, gw 200 and gt (400-200)/2 = 100.
+                    ' gl is passed to DrawImage as the x offset and gt as the y offset, so a tall
+                    ' picture's horizontal margin goes into gl. Example: a 600x600 picture in a
+                    ' 400x200 area gives gh 200, gw 200 and gl (400-200)/2 = 100.
                     gw = CInt(abmp.Width * (mh / abmp.Height))
-                    gl = 0
-                    gt = CInt((mw - gw) / 2)
+                    gt = 0
+                    gl = CInt((mw - gw) / 2)
                     ' A picture wider than the area is refitted to the width, and the vertical
-                    ' margin goes into gl. Example: 1200x300 in a 400x200 area gives gw 400, gh
-                    ' 100 and gl 50.
+                    ' margin goes into gt. Example: 1200x300 in a 400x200 area gives gw 400, gh
+                    ' 100 and gt 50.
                     If gw > mw Then
                         gw = mw
                         gh = CInt(abmp.Height * (mw / abmp.Width))
-                        gt = 0
-                        gl = CInt((mh - gh) / 2)
+                        gl = 0
+                        gt = CInt((mh - gh) / 2)
                     End If
                 Else
                     Me.PictureBox1.BackColor = Color.White
@@ -683,8 +683,8 @@ Public Class Form1
                             End If
                     End Select
                     ' The picture now fills the shrunken window, so it is drawn with no offset.
-                    gt = 0
                     gl = 0
+                    gt = 0
                     Me.Width = gw
                     Me.Height = gh
                     f3.Width = gw
@@ -702,7 +702,7 @@ Public Class Form1
                     ' hyouji.
                     Dim g As Graphics = PictureBox1.CreateGraphics
                     PictureBox1.Refresh()
-                    g.DrawImage(abmp, gt, gl, gw, gh)
+                    g.DrawImage(abmp, gl, gt, gw, gh)
                     g.Dispose()
 
                     If settm = True And setchk = True And f2.ibsw = False Then
@@ -728,7 +728,7 @@ Public Class Form1
 
                     Dim g As Graphics = PictureBox1.CreateGraphics
                     PictureBox1.Refresh()
-                    g.DrawImage(abmp, gt, gl, gw, gh)
+                    g.DrawImage(abmp, gl, gt, gw, gh)
                     g.Dispose()
                     If settm = True And setchk = True And f2.ibsw = False Then
                         f2.Activate()
@@ -756,7 +756,7 @@ Public Class Form1
                         If hyoujisw = False Then
                             Dim g As Graphics = PictureBox1.CreateGraphics
                             PictureBox1.Refresh()
-                            g.DrawImage(abmp, gt, gl, gw, gh)
+                            g.DrawImage(abmp, gl, gt, gw, gh)
                             If kouka = False Then
                                 Me.Opacity = mo
                                 Me.BringToFront()
@@ -819,7 +819,7 @@ Public Class Form1
                         If hyoujisw = False Then
                             Dim g As Graphics = f3.PictureBox1.CreateGraphics
                             f3.PictureBox1.Refresh()
-                            g.DrawImage(abmp, gt, gl, gw, gh)
+                            g.DrawImage(abmp, gl, gt, gw, gh)
                             If kouka = False Then
                                 f3.Opacity = mo
                                 f3.BringToFront()
@@ -1093,21 +1093,21 @@ Public Class Form1
     ''' Returns the target of a .lnk shortcut, comparing the extension case-insensitively, through
     ''' the WScript.Shell COM object with late binding. Any other path comes back unchanged.
     ''' </summary>
-    Function LinkSource(ByVal XX As String) As String
+    Function LinkSource(ByVal linkpath As String) As String
         Dim linkstr As String
-        linkstr = XX
+        linkstr = linkpath
 
-        If LCase(Microsoft.VisualBasic.Right(XX, 4)) = ".lnk" Then
-            Dim WsHELL As Object
-            WsHELL = CreateObject("WScript.Shell")
+        If LCase(Microsoft.VisualBasic.Right(linkpath, 4)) = ".lnk" Then
+            Dim wshell As Object
+            wshell = CreateObject("WScript.Shell")
 
-            Dim LynK As Object
-            LynK = WsHELL.CreateShortcut(XX)
+            Dim link As Object
+            link = wshell.CreateShortcut(linkpath)
 
-            linkstr = LynK.TargetPath
+            linkstr = link.TargetPath
 
-            WsHELL = Nothing
-            LynK = Nothing
+            wshell = Nothing
+            link = Nothing
 
         End If
         Return linkstr
@@ -1400,19 +1400,19 @@ Public Class Form1
             smaksw = False
         End If
 
-        Dim mu, hu, wu, tu As Integer
-        mu = mt
-        hu = ml
+        Dim tu, lu, wu, hu As Integer
+        tu = mt
+        lu = ml
         wu = mw
-        tu = mh
+        hu = mh
         mt = mt3
         ml = ml3
         mw = mw3
         mh = mh3
-        mt3 = mu
-        ml3 = hu
+        mt3 = tu
+        ml3 = lu
         mw3 = wu
-        mh3 = tu
+        mh3 = hu
         ' t03 and l03 record the screen origin at the time of the swap.
         t03 = t0
         l03 = l0
@@ -1422,10 +1422,10 @@ Public Class Form1
         hyoujisw = hyoujisw2
         hyoujisw2 = hy
 
-        Dim haikeiint As Color
-        haikeiint = bc
+        Dim haikei As Color
+        haikei = bc
         bc = bc2
-        bc2 = haikeiint
+        bc2 = haikei
 
         If hyoujisw = False Then
             PictureBox1.BackColor = bc

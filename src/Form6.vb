@@ -56,14 +56,14 @@ Public Class Form6
             Dim savfn As String
             infn = InputBox("保存するリストの名前を入力して下さい。", "areaslide4.2 保存リスト名入力")
             Dim c() As Char = System.IO.Path.GetInvalidFileNameChars
-            Dim f7in As Boolean
+            Dim chksw As Boolean
             Dim thn As Boolean
             If infn.IndexOfAny(c) < 0 Then 'Is in Invalid FileName Char?
-                f7in = False
+                chksw = False
             Else
-                f7in = True
+                chksw = True
             End If
-            If infn <> "" And f7in = False Then
+            If infn <> "" And chksw = False Then
                 thn = False
                 savfn = F1.cd & "\" & infn & ".hal"
                 ' The list file exists when Dir returns its bare name.
@@ -73,7 +73,7 @@ Public Class Form6
                     ' answer is used as the new name.
                     infn = InputBox("同名のリストがあります。" & vbCrLf & "上書きしますか？", "areaslide4.2 再生リスト上書き確認", infn)
                     If infn.IndexOfAny(c) >= 0 Then
-                        f7in = True
+                        chksw = True
                         thn = True
                         MsgBox("ファイル名に使用できない文字が含まれています。", MsgBoxStyle.Exclamation, "areaslide4.2 リスト名登録不可能")
                     ElseIf infn <> "" Then
@@ -86,20 +86,20 @@ Public Class Form6
                     ' The count is written first, then one line per entry. A reader of the .hal
                     ' file must take the count before the entries.
                     FileOpen(74, savfn, OpenMode.Output)
-                    Dim f6 As Integer
+                    Dim i As Integer
                     Write(74, F1.f4.ListBox1.Items.Count)
-                    For f6 = 0 To F1.f4.ListBox1.Items.Count - 1
-                        Write(74, F1.f4.ListBox1.Items(f6))
-                    Next f6
+                    For i = 0 To F1.f4.ListBox1.Items.Count - 1
+                        Write(74, F1.f4.ListBox1.Items(i))
+                    Next i
                     FileClose(74)
                 End If
-            ElseIf infn <> "" And f7in = True Then
+            ElseIf infn <> "" And chksw = True Then
                 MsgBox("ファイル名に使用できない文字が含まれています。", MsgBoxStyle.Exclamation, "areaslide4.2 リスト名登録不可能")
             End If
             ' A name with invalid characters asks again through a nested call. That call also runs
             ' iechk again and restores the flags it saw before the outer call restores the
             ' originals.
-            If f7in = True Then
+            If chksw = True Then
                 lh()
             End If
         End If
@@ -114,7 +114,7 @@ Public Class Form6
     Private Sub iechk()
         Dim b As Integer = 0
         Dim c As Integer
-        Dim f8msg As MsgBoxResult
+        Dim msg As MsgBoxResult
         ReDim ienglist(0)
         ietest = False
         For c = 0 To F1.f4.ListBox1.Items.Count - 1
@@ -133,8 +133,8 @@ Public Class Form6
             End If
         Next
         If ietest = True Then
-            f8msg = MsgBox(b & "枚のインターネット一時ファイルが含まれています。" & vbCrLf & "保存先を指定してください。", MsgBoxStyle.OkCancel, "areaslide4.2 一時ファイルの保存確認。")
-            If f8msg = MsgBoxResult.Ok Then
+            msg = MsgBox(b & "枚のインターネット一時ファイルが含まれています。" & vbCrLf & "保存先を指定してください。", MsgBoxStyle.OkCancel, "areaslide4.2 一時ファイルの保存確認。")
+            If msg = MsgBoxResult.Ok Then
                 iehozon()
             End If
         End If
@@ -455,14 +455,14 @@ Public Class Form6
             renname = InputBox("ファイル名に使用できない文字が含まれています、" & vbCrLf & "別のファイル名を入力して下さい。" & vbCrLf & "複数ファイルの場合は後ろに連番が入ります。", "areaslide4.2 リネームファイル名入力")
         End If
         Dim c() As Char = System.IO.Path.GetInvalidFileNameChars
-        Dim f7in As Boolean
+        Dim chksw As Boolean
         If renname.IndexOfAny(c) < 0 Then 'Is in Invalid FileName Char?
-            f7in = False
+            chksw = False
         Else
-            f7in = True
+            chksw = True
         End If
         Dim nocancel As MsgBoxResult
-        If f7in = True Then
+        If chksw = True Then
             ' Repeats until a name with no invalid characters is given. The inner call asks about
             ' a cancel itself.
             kakinamechk(True)
