@@ -4,10 +4,6 @@ Partial Public Class Form2
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses bind to these fields. Assigning a new object to one of them
-    ''' moves its handlers to the new object and detaches them from the old one.
-    ''' </summary>
     Friend WithEvents Labelapname As System.Windows.Forms.Label
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents ButtonF As System.Windows.Forms.Button
@@ -52,33 +48,15 @@ Partial Public Class Form2
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 
     Private mmsw As Boolean
-    ''' <summary>
-    ''' One As clause covers both names, so x and y are both Integer.
-    ''' </summary>
     Private x, y As Integer
-    ''' <summary>
-    ''' Public fields such as this one can be set from outside the form. Code here must not assume
-    ''' their value changes only through this class.
-    ''' </summary>
     Public ctrlsw As Boolean
 
-    ''' <summary>
-    ''' Dim at class level declares a Private field, the same as the fields around it.
-    ''' </summary>
     Dim hsw As Boolean
     Private keyint As Integer
     Public keysw As Boolean
 
     Private tsw As Boolean
-    ''' <summary>
-    ''' yt stays Nothing until an array is assigned. Reading its Length or an element before then
-    ''' throws NullReferenceException.
-    ''' </summary>
     Private yt() As String
-    ''' <summary>
-    ''' Field initializers run before the constructor body, so t is already 0 before any control
-    ''' exists.
-    ''' </summary>
     Private t As Integer = 0
     Private lyc As Integer
 
@@ -91,21 +69,14 @@ Partial Public Class Form2
     Public v As Integer
     Public f6sw As Boolean
 
-#Region "課題"
-
     Private kakidir As String
     Public kakidasisw As Boolean
     Private lcsw As Boolean
-
-#End Region
 
     Private lb3sw As Boolean
     Private renname As String
     Private renint As Integer
     Private kakirensw As Boolean
-    ''' <summary>
-    ''' kakifld is Nothing until assigned, the same as yt.
-    ''' </summary>
     Private kakifld() As String
     Private kakifldi As Integer
     Private kakifname As String
@@ -113,29 +84,17 @@ Partial Public Class Form2
     Private kakifci As Integer
     Private kakifldn As String
     Private ietest As Boolean
-    ''' <summary>
-    ''' ienglist is Nothing until assigned, the same as yt.
-    ''' </summary>
     Private ienglist() As String
 
-    ''' <summary>
-    ''' InitializeComponent must run first. Until it does, every WithEvents control field is
-    ''' Nothing, so any constructor code that touches a control belongs after that call.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' components stays Nothing when no container-owned component was created, and the check
-        ' keeps Dispose from throwing. Testing disposing leaves managed objects alone when the
-        ' call comes from finalization.
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
-        ' The base call comes last and runs on every path. This releases the form's handle and
-        ' child controls even when components is Nothing.
         MyBase.Dispose(disposing)
     End Sub
 

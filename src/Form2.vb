@@ -1,23 +1,10 @@
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
-    ''' <summary>
-    ''' WithEvents lets Handles clauses bind to these fields. Assigning another control to one of
-    ''' them moves its handlers to the new control and detaches them from the old one, so replace
-    ''' these fields only together with their handlers in mind.
-    ''' </summary>
     Friend WithEvents Buttonlisthozon As System.Windows.Forms.Button
     Friend WithEvents Buttonlistyomikomi As System.Windows.Forms.Button
     Friend WithEvents Buttonlistdel As System.Windows.Forms.Button
-    ''' <summary>
-    ''' SelectedIndex is -1 when nothing is selected, so code reading the chosen list has to check
-    ''' for that before indexing Items.
-    ''' </summary>
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents Labelsinkouhyouji As System.Windows.Forms.Label
-    ''' <summary>
-    ''' Setting a TrackBar Value outside Minimum..Maximum throws ArgumentOutOfRangeException, so
-    ''' saved values need clamping to the range before they are assigned.
-    ''' </summary>
     Friend WithEvents TrackBartop As System.Windows.Forms.TrackBar
     Friend WithEvents TrackBarleft As System.Windows.Forms.TrackBar
     Friend WithEvents Labeltop As System.Windows.Forms.Label
@@ -51,11 +38,6 @@ Partial Public Class Form2
     Friend WithEvents CheckBoxsaidai2 As System.Windows.Forms.CheckBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    ''' <summary>
-    ''' This Windows Forms timer raises Tick on the UI thread, so its handler may touch controls
-    ''' directly. A long-running handler blocks the window, and ticks are not queued up while it
-    ''' runs.
-    ''' </summary>
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ListBox2 As System.Windows.Forms.ListBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
