@@ -1,7 +1,7 @@
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
-#Region "キー入力遷移とマウスホイールイベントの発生"
+#Region "矢印キー処理"
     ''' <summary>
     ''' The base handler is never called, so Tab and the arrow keys never move focus between
     ''' controls on this form. An arrow handled here returns True, so it does not reach

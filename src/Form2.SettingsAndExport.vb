@@ -525,7 +525,7 @@ Partial Public Class Form2
 		f2set()
     End Sub
 #End Region
-#Region " カウント数表示処理 "
+#Region " トラックバー選択処理 "
 
     Private Sub TrackBartop_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBartop.Enter
 		f6sw = True
@@ -558,7 +558,7 @@ Partial Public Class Form2
 		f6sw = False
     End Sub
 #End Region
-#Region " モニター１優先ボタン処理 "
+#Region " エリア切換えボタン処理 "
 
     Private Sub Buttonarea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buttonarea.Click
         F1.areakirikae()
@@ -615,7 +615,7 @@ Partial Public Class Form2
         Timer1.Enabled = True
     End Sub
 #End Region
-#Region " フォーム2初期呼び出し時の集約処理 "
+#Region " 収集モードボタン処理 "
 
     Private Sub Buttonsm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buttonsm.Click
         F1.shuushuu()
