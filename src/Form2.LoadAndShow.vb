@@ -293,6 +293,8 @@ Partial Public Class Form2
         F1.kioku()
         F1.setchk = False
         Me.Hide()
+        ' Mono leaves the keyboard focus on a hidden form's control, so it is handed to the area.
+        If ContainsFocus Then F1.Focus()
     End Sub
 
     Private Sub Buttonend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buttonend.Click

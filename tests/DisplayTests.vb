@@ -46,9 +46,18 @@ Public Class DisplayTests
 
                            Key(h.F, Keys.O)
                            Down(h.F.PictureBox1, MouseButtons.Right, 10, 200)
+                           h.F.f2.TabControl1.SelectedIndex = 2
+                           h.F.f2.TrackBarop.Focus()
                            Scroll(h.F.f2.TrackBarop, 60)
                            Assert.Equal(0.6F, h.F.mo)
                            Assert.Equal(60.0F, h.F.tbo)
+                           ' Ctrl closes the settings window; an arrow then typed on the area steps once and leaves the slider as set.
+                           Key(h.F, Keys.ControlKey)
+                           Dim at = h.F.sinkou
+                           ExitTests.Run("xdotool", "key --window " & h.F.Handle.ToInt64() & " Right")
+                           Harness.Pump(300)
+                           Assert.Equal((at + 1) Mod 2, h.F.sinkou)
+                           Assert.Equal(0.6F, h.F.mo)
 
                            Key(h.F, Keys.T)
                            Assert.True(h.F.TopMost And h.F.f3.TopMost)

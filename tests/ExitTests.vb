@@ -1,6 +1,6 @@
 Public Class ExitTests
 
-    Private Shared Function Run(ByVal file As String, ByVal args As String) As String
+    Friend Shared Function Run(ByVal file As String, ByVal args As String) As String
         Dim start As New Diagnostics.ProcessStartInfo(file, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}
         start.EnvironmentVariables("LC_ALL") = "C.UTF-8"
         Dim p = Diagnostics.Process.Start(start)
